@@ -195,9 +195,10 @@ Public Class Synchronisation
                 autPing = False
             End If
             ' Only the first category is kept. A post with no categories throws here; the error is
-            ' shown, that post gets no file, and the loop goes on.
+            ' shown, that post gets no file, and the loop goes on. The comment folder is made only
+            ' when missing, so the comment queues below are not emptied before they are sent.
             Try
-                fonctions.ecrirePostFichier(accueil.blogId, post.postid, post.title, post.description, post.categories(0), autCom, autPing, post.dateCreated, post.wp_author_display_name, True)
+                fonctions.ecrirePostFichier(accueil.blogId, post.postid, post.title, post.description, post.categories(0), autCom, autPing, post.dateCreated, post.wp_author_display_name, Not My.Computer.FileSystem.DirectoryExists("messages/" & accueil.blogId & "/coms/" & post.postid))
             Catch ex As Exception
                 MsgBox("erreur" & ex.Message)
             End Try
@@ -214,7 +215,7 @@ Public Class Synchronisation
         Dim tabNomFic() As String
 
         For Each folderCom In folderComDir
-            tabNomFic = folderCom.Split("\")
+            tabNomFic = folderCom.Split(IO.Path.DirectorySeparatorChar)
             ' The last path segment is taken as the post id, so "…\coms\12" gives 12. A
             ' non-numeric folder name throws here.
             idPost = tabNomFic(tabNomFic.Length - 1)

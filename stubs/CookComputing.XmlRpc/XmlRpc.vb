@@ -144,14 +144,15 @@ Namespace CookComputing.XmlRpc
                             Next
                             Return struct
                         End If
-                        resultat = Activator.CreateInstance(type)
+                        ' Typée ValueType, la structure n'est pas recopiée à chaque passage en argument.
+                        Dim champs As ValueType = Activator.CreateInstance(type)
                         For Each membre As XElement In noeud.Elements("member")
                             Dim champ As FieldInfo = type.GetField(membre.Element("name").Value)
                             If champ IsNot Nothing Then
-                                champ.SetValue(resultat, lire(membre.Element("value"), champ.FieldType))
+                                champ.SetValue(champs, lire(membre.Element("value"), champ.FieldType))
                             End If
                         Next
-                        Return resultat
+                        Return champs
                     Case Else
                         resultat = noeud.Value
                 End Select
