@@ -1,0 +1,96 @@
+'Tâche 11 : les files faites hors ligne partent vers le blog quand il est choisi en ligne, puis les
+'copies locales sont refaites depuis le blog.
+Public Class SynchronisationTests
+
+    Private Sub Categorie(ByVal f As accueil, ByVal nom As String, ByVal supprimer As Boolean)
+        If supprimer Then
+            Choisir(f.ListBoxCateg, nom)
+            f.ButtonSupprimerCateg.PerformClick()
+        Else
+            f.TextBoxCateg.Text = nom
+            f.ButtonAjouterCateg.PerformClick()
+        End If
+    End Sub
+
+    <Fact>
+    Public Sub ChaqueFileAtteintLeBlogEtLesCopiesSuiventLeBlog()
+        Executer(
+            Sub()
+                ' en ligne : ce que le blog a déjà
+                Dim f As accueil = AjouterBlog(Ouvrir(), "Local", Pass)
+                Dim aModifier As String = Unique("A modifier"), aSupprimer As String = Unique("A supprimer")
+                Dim idSupprime As Integer = Publier(f, aSupprimer)
+                Dim idModifie As Integer = Publier(f, aModifier)
+                Dim comModifie As String = Unique("Com à modifier"), comSupprime As String = Unique("Com à supprimer")
+                Commenter(f, comModifie)
+                Commenter(f, comSupprime)
+                Dim categSupprimee As String = Unique("Catégorie à supprimer")
+                Categorie(f, categSupprimee, False)
+
+                ' hors ligne : une file de chaque sorte
+                f = Basculer(f, Adresse, AdresseHorsLigne)
+                Dim categNouvelle As String = Unique("Catégorie nouvelle"), categJamais As String = Unique("Catégorie jamais envoyée")
+                Categorie(f, categNouvelle, False)
+                Categorie(f, categSupprimee, True)
+                Categorie(f, categJamais, False)
+                Categorie(f, categJamais, True)
+                Assert.Contains("-1", CType(Fichiers.getIdCategTempFichier(), List(Of String)))
+
+                Dim nouveau As String = Unique("Nouveau"), comNouveau As String = Unique("Com nouveau")
+                Publier(f, nouveau)
+                Commenter(f, comNouveau)
+
+                Choisir(f.ListBoxPost, aModifier)
+                f.ButtonOuvrirPost.PerformClick()
+                Dim evPost As editVisuPost = dormero.My.MyProject.Forms.editVisuPost
+                evPost.ButtonEdit.PerformClick()
+                Dim modifie As String = Unique("Modifié")
+                evPost.TextBoxTitre.Text = modifie
+                evPost.ButtonPub.PerformClick()
+
+                Choisir(f.ListBoxPost, modifie)
+                Choisir(f.ListBoxCom, comModifie)
+                f.ButtonOuvrirCom.PerformClick()
+                Dim evCom As editVisuCom = dormero.My.MyProject.Forms.editVisuCom
+                evCom.ButtonEdit.PerformClick()
+                Dim comModifieApres As String = Unique("Com modifié")
+                evCom.RichTextBoxContenu.Text = comModifieApres
+                evCom.ButtonPub.PerformClick()
+                Choisir(f.ListBoxPost, modifie)
+                Choisir(f.ListBoxCom, comSupprime)
+                f.ButtonSupprimerCom.PerformClick()
+
+                Choisir(f.ListBoxPost, aSupprimer)
+                f.ButtonSupprimerPost.PerformClick()
+                Messages.Clear()
+
+                ' de nouveau en ligne : le choix du blog synchronise
+                f = Basculer(f, AdresseHorsLigne, Adresse)
+                Assert.Empty(Messages)
+
+                Dim categs As String() = CType(Blog.getCategBlog(True), xmlWord.category()).Select(Function(c) CStr(c.categoryName)).ToArray()
+                Assert.Contains(categNouvelle, categs)
+                Assert.DoesNotContain(categSupprimee, categs)
+                Assert.True(CInt(Fichiers.getIdCategFichier(categNouvelle)) > 0)
+                Assert.False(File.Exists("messages/1/categTemp.ini"))
+
+                Dim posts As xmlWord.Post() = PostsDuBlog()
+                Dim titres As String() = posts.Select(Function(p) CStr(p.title)).ToArray()
+                Assert.Contains(modifie, titres)
+                Assert.DoesNotContain(aModifier, titres)
+                Assert.DoesNotContain(aSupprimer, titres)
+                Dim idNouveau As Integer = posts.Single(Function(p) CStr(p.title) = nouveau).postid
+                Assert.Equal(New String() {comNouveau}, ComsDuBlog(idNouveau).Select(Function(c) CStr(c.content).Trim()).ToArray())
+                Assert.Equal(New String() {comModifieApres}, ComsDuBlog(idModifie).Select(Function(c) CStr(c.content).Trim()).ToArray())
+
+                Assert.Equal(posts.Select(Function(p) "post" & CStr(p.postid) & ".msg").OrderBy(Function(n) n).ToArray(), Directory.GetFiles("messages/1/pub").Select(Function(n) Path.GetFileName(n)).OrderBy(Function(n) n).ToArray())
+                Assert.Equal(New String() {"com" & ComsDuBlog(idNouveau)(0).comment_id & ".cm"}, Directory.GetFiles("messages/1/coms/" & idNouveau & "/pub").Select(Function(n) Path.GetFileName(n)))
+                Assert.False(Directory.Exists("messages/1/coms/100000"))
+                Assert.Empty(Directory.GetFiles("messages/1/temp", "*", SearchOption.AllDirectories))
+                Assert.Empty(Directory.GetFiles("messages/1/coms/" & idModifie & "/temp", "*", SearchOption.AllDirectories))
+                Assert.Empty(Fichiers.getMsgDelTemp())
+                Assert.Empty(Fichiers.getComDelTemp(idModifie))
+                Assert.False(Directory.Exists("messages/1/coms/" & idSupprime))
+            End Sub)
+    End Sub
+End Class
