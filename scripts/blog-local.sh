@@ -1,16 +1,18 @@
 #!/usr/bin/env bash
 # Installe (s'il manque), configure et démarre le blog local : WordPress de Debian sur localhost:8080,
-# compte dormero / dormero. Peut être lancé plusieurs fois. Affiche l'adresse XML-RPC.
+# compte dormero / dormero. Peut être lancé plusieurs fois ; avec --neuf, le blog est vidé et
+# réinstallé. Affiche l'adresse XML-RPC.
 set -eu
 PORT=8080
 ADRESSE="http://localhost:$PORT/xmlrpc.php"
 
-if ! dpkg -s wordpress mariadb-server php-mysql php-xml php-cli >/dev/null 2>&1; then
+if ! dpkg -s wordpress mariadb-server php-mysql php-xml php-cli curl >/dev/null 2>&1; then
   apt-get update -qq
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq --no-install-recommends wordpress mariadb-server php-mysql php-xml php-cli curl >/dev/null
 fi
 
 mysqladmin ping >/dev/null 2>&1 || service mariadb start >/dev/null
+if [ "${1:-}" = "--neuf" ]; then mysql -e "DROP DATABASE IF EXISTS dormero"; fi
 mysql -e "CREATE DATABASE IF NOT EXISTS dormero; CREATE USER IF NOT EXISTS 'dormero'@'localhost' IDENTIFIED BY 'dormero'; GRANT ALL ON dormero.* TO 'dormero'@'localhost';"
 
 cat > /etc/wordpress/config-localhost.php <<'PHP'

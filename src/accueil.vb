@@ -107,6 +107,8 @@ Public Class accueil
     Private Sub ButtonOuvrirPost_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOuvrirPost.Click
         If ListBoxPost.SelectedIndex < 0 Then Return
         Dim fichier As String = fichiersPost(ListBoxPost.SelectedIndex)
+        'une fenêtre d'édition déjà ouverte garderait le message précédent
+        If editVisuPost.Visible Then editVisuPost.Close()
         editVisuPost.addVisuInfo(fonctions.getPostIdText(fichier, "titre"), fonctions.getPostIdText(fichier, "contenu"), fonctions.getPostIdText(fichier, "categ"), fonctions.getPostIdText(fichier, "post_id"), fonctions.getPostIdText(fichier, "auteur"), fonctions.getPostIdText(fichier, "date"), fonctions.getPostIdText(fichier, "autoriserCom") = "true", fonctions.getPostIdText(fichier, "autoriserPing") = "true")
         editVisuPost.Show()
     End Sub
@@ -169,6 +171,7 @@ Public Class accueil
     Private Sub ButtonOuvrirCom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOuvrirCom.Click
         If ListBoxCom.SelectedIndex < 0 Then Return
         Dim fichier As String = fichiersCom(ListBoxCom.SelectedIndex)
+        If editVisuCom.Visible Then editVisuCom.Close()
         editVisuCom.addVisuForm(fonctions.getPostIdText(fichier, "post_id"), fonctions.getPostIdText(fichier, "com_id"), fonctions.getPostIdText(fichier, "contenu"), fonctions.getPostIdText(fichier, "date"), fonctions.getPostIdText(fichier, "auteur"))
         editVisuCom.Show()
     End Sub
