@@ -112,7 +112,7 @@ Module Banc
     'publie un message par la fenêtre principale puis le choisit ; rend son id
     Public Function Publier(ByVal f As accueil, ByVal titre As String) As Integer
         f.TextBoxTitre.Text = titre
-        f.RichTextBoxContenu.Text = "Contenu de " & titre
+        f.RichTextBoxContenu.Text = "Contenu de " & titre & vbLf & "seconde ligne"
         f.ButtonPublier.PerformClick()
         Choisir(f.ListBoxPost, titre)
         Return IdChoisi(Fichiers.getPostByBlogId(1), f.ListBoxPost, "post_id")
@@ -125,6 +125,16 @@ Module Banc
         Choisir(f.ListBoxCom, texte)
         Return IdChoisi(Fichiers.getComByPostId(IdChoisi(Fichiers.getPostByBlogId(1), f.ListBoxPost, "post_id")), f.ListBoxCom, "com_id")
     End Function
+
+    Public Sub AjouterCategorie(ByVal f As accueil, ByVal nom As String)
+        f.TextBoxCateg.Text = nom
+        f.ButtonAjouterCateg.PerformClick()
+    End Sub
+
+    Public Sub SupprimerCategorie(ByVal f As accueil, ByVal nom As String)
+        Choisir(f.ListBoxCateg, nom)
+        f.ButtonSupprimerCateg.PerformClick()
+    End Sub
 
     'l'id lu dans le fichier de l'élément choisi d'une liste de la fenêtre principale
     Public Function IdChoisi(ByVal fichiersListe As List(Of String), ByVal liste As ListBox, ByVal cle As String) As Integer

@@ -35,10 +35,13 @@ Public Class BlogsTests
     Public Sub HoteInconnuOuvreLeBlogHorsLigneAvecLeNomEnregistre()
         Executer(
             Sub()
-                Dim f As accueil = BlogHorsLigne()
+                Fichiers.addProfilFichier("Hors ligne", 1, AdresseHorsLigne, Login, Pass)
+                File.WriteAllText("messages/1/blogName.ini", "Mon blog")
+                Dim f As accueil = Ouvrir()
+                f.ListBoxBlog.SelectedIndex = 0
                 Assert.True(f.noConnexion)
                 Assert.Equal("Hors ligne", f.LabelMode.Text)
-                Assert.Equal("Nom du Blog", f.LabelTitre.Text)
+                Assert.Equal("Mon blog", f.LabelTitre.Text)
                 Assert.False(f.ButtonSynchro.Enabled)
                 Assert.Equal(New Object() {AdresseHorsLigne, Login, Pass}, New Object() {f.adress, f.login, f.pass})
             End Sub)

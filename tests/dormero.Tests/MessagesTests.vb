@@ -15,7 +15,7 @@ Public Class MessagesTests
                 Dim id As Integer = Publier(f, titre)
                 Dim post As xmlWord.Post = PostsDuBlog().Single(Function(p) CStr(p.title) = titre)
                 Assert.Equal(id, CInt(post.postid))
-                Assert.Equal("Contenu de " & titre, CStr(post.description))
+                Assert.Equal("Contenu de " & titre & vbLf & "seconde ligne", CStr(post.description))
                 Assert.Equal(1, post.mt_allow_comments)
                 Assert.Equal(0, post.mt_allow_pings)
                 Dim fichier As String = "messages/1/pub/post" & id & ".msg"
@@ -35,6 +35,7 @@ Public Class MessagesTests
                 Dim titre As String = Unique("Hors ligne")
                 Assert.Equal(100000, Publier(f, titre))
                 Assert.Equal(titre, Fichiers.getPostIdText("messages/1/temp/post100000.msg", "titre"))
+                Assert.Equal(New String() {"Contenu de " & titre, "seconde ligne"}, Fichiers.getPostIdText("messages/1/temp/post100000.msg", "contenu").ToArray())
                 Assert.Equal("100001", File.ReadAllText("messages/1/offLine.cpt").Trim())
                 Assert.Equal(New Object() {titre}, f.ListBoxPost.Items.Cast(Of Object)().ToArray())
                 Assert.True(Directory.Exists("messages/1/coms/100000/temp/edit"))
@@ -121,6 +122,15 @@ Public Class MessagesTests
                 Assert.False(File.Exists("messages/1/pub/post" & id & ".msg"))
                 Assert.False(Directory.Exists("messages/1/coms/" & id))
                 Assert.DoesNotContain(titre, f.ListBoxPost.Items.Cast(Of String)())
+
+                ' un message que le blog n'a plus : le blog refuse, la copie locale reste
+                Dim parti As String = Unique("Parti")
+                id = Publier(f, parti)
+                Blog.delPostBlog(id)
+                Blog.delPostBlog(id)
+                f.ButtonSupprimerPost.PerformClick()
+                Assert.Equal(New String() {"Erreur de communication"}, Messages)
+                Assert.True(File.Exists("messages/1/pub/post" & id & ".msg"))
             End Sub)
     End Sub
 

@@ -2,16 +2,6 @@
 'copies locales sont refaites depuis le blog.
 Public Class SynchronisationTests
 
-    Private Sub Categorie(ByVal f As accueil, ByVal nom As String, ByVal supprimer As Boolean)
-        If supprimer Then
-            Choisir(f.ListBoxCateg, nom)
-            f.ButtonSupprimerCateg.PerformClick()
-        Else
-            f.TextBoxCateg.Text = nom
-            f.ButtonAjouterCateg.PerformClick()
-        End If
-    End Sub
-
     <Fact>
     Public Sub ChaqueFileAtteintLeBlogEtLesCopiesSuiventLeBlog()
         Executer(
@@ -25,15 +15,15 @@ Public Class SynchronisationTests
                 Commenter(f, comModifie)
                 Commenter(f, comSupprime)
                 Dim categSupprimee As String = Unique("Catégorie à supprimer")
-                Categorie(f, categSupprimee, False)
+                AjouterCategorie(f, categSupprimee)
 
                 ' hors ligne : une file de chaque sorte
                 f = Basculer(f, Adresse, AdresseHorsLigne)
                 Dim categNouvelle As String = Unique("Catégorie nouvelle"), categJamais As String = Unique("Catégorie jamais envoyée")
-                Categorie(f, categNouvelle, False)
-                Categorie(f, categSupprimee, True)
-                Categorie(f, categJamais, False)
-                Categorie(f, categJamais, True)
+                AjouterCategorie(f, categNouvelle)
+                SupprimerCategorie(f, categSupprimee)
+                AjouterCategorie(f, categJamais)
+                SupprimerCategorie(f, categJamais)
                 Assert.Contains("-1", CType(Fichiers.getIdCategTempFichier(), List(Of String)))
 
                 Dim nouveau As String = Unique("Nouveau"), comNouveau As String = Unique("Com nouveau")
