@@ -145,6 +145,10 @@ Module Banc
         Return Blog.getPosts()
     End Function
 
+    Public Function CategoriesDuBlog() As String()
+        Return CType(Blog.getCategBlog(True), xmlWord.category()).Select(Function(c) CStr(c.categoryName)).ToArray()
+    End Function
+
     Public Function ComsDuBlog(ByVal postId As Integer) As xmlWord.Comment()
         Return Blog.getComments(postId)
     End Function

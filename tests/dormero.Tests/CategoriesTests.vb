@@ -1,10 +1,6 @@
 'Tâche 10 : les catégories du blog, ajoutées et supprimées.
 Public Class CategoriesTests
 
-    Private Function NomsDuBlog() As String()
-        Return CType(Blog.getCategBlog(True), xmlWord.category()).Select(Function(c) CStr(c.categoryName)).ToArray()
-    End Function
-
     <Fact>
     Public Sub EnLigneAjoutEtSuppressionVontAuBlog()
         Executer(
@@ -12,12 +8,12 @@ Public Class CategoriesTests
                 Dim f As accueil = AjouterBlog(Ouvrir(), "Local", Pass)
                 Dim nom As String = Unique("Catégorie")
                 AjouterCategorie(f, nom)
-                Assert.Contains(nom, NomsDuBlog())
+                Assert.Contains(nom, CategoriesDuBlog())
                 Dim id As String = Fichiers.getIdCategFichier(nom)
                 Assert.True(CInt(id) > 0)
                 Assert.Contains(nom, f.ComboBoxCateg.Items.Cast(Of String)())
                 SupprimerCategorie(f, nom)
-                Assert.DoesNotContain(nom, NomsDuBlog())
+                Assert.DoesNotContain(nom, CategoriesDuBlog())
                 Assert.DoesNotContain(nom, CType(Fichiers.getCategFichier(False), List(Of String)))
                 Assert.DoesNotContain(nom, f.ListBoxCateg.Items.Cast(Of String)())
             End Sub)

@@ -58,7 +58,7 @@ Public Class SynchronisationTests
                 f = Basculer(f, AdresseHorsLigne, Adresse)
                 Assert.Empty(Messages)
 
-                Dim categs As String() = CType(Blog.getCategBlog(True), xmlWord.category()).Select(Function(c) CStr(c.categoryName)).ToArray()
+                Dim categs As String() = CategoriesDuBlog()
                 Assert.Contains(categNouvelle, categs)
                 Assert.DoesNotContain(categSupprimee, categs)
                 Assert.True(CInt(Fichiers.getIdCategFichier(categNouvelle)) > 0)
