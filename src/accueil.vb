@@ -81,6 +81,7 @@ Public Class accueil
     Private Sub ButtonSynchro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSynchro.Click
         Chargement.Show()
         Chargement.Refresh()
+        Application.DoEvents()
         Synchronisation.synchroCateg()
         Chargement.Close()
         updateListMessageOff()

@@ -79,9 +79,9 @@ Module Banc
     End Function
 
     'ajoute un blog par la fenêtre principale, qui le choisit
-    Public Function AjouterBlog(ByVal f As accueil, ByVal nom As String, ByVal motDePasse As String) As accueil
+    Public Function AjouterBlog(ByVal f As accueil, ByVal nom As String, ByVal motDePasse As String, Optional ByVal adresseBlog As String = Adresse) As accueil
         f.TextBoxNom.Text = nom
-        f.TextBoxAdresse.Text = Adresse
+        f.TextBoxAdresse.Text = adresseBlog
         f.TextBoxLogin.Text = Login
         f.TextBoxPass.Text = motDePasse
         f.ButtonAjouterBlog.PerformClick()

@@ -83,4 +83,51 @@ Public Class SynchronisationTests
                 Assert.False(Directory.Exists("messages/1/coms/" & idSupprime))
             End Sub)
     End Sub
+
+    'Chargement est à l'écran pendant que la synchronisation attend le blog : un relais vers le
+    'blog local prend l'écran au premier appel qui suit l'affichage de Chargement
+    <Fact>
+    Public Sub LeChargementEstALEcranPendantLaSynchronisation()
+        Dim zone As Rectangle, attendu As Bitmap = Nothing, vu As Bitmap = Nothing
+        Dim relais As New HttpListener()
+        relais.Prefixes.Add("http://localhost:8081/")
+        relais.Start()
+        Dim fil As New Threading.Thread(
+            Sub()
+                Try
+                    While True
+                        Dim appel As HttpListenerContext = relais.GetContext()
+                        If attendu IsNot Nothing AndAlso vu Is Nothing Then
+                            vu = New Bitmap(zone.Width, zone.Height)
+                            Graphics.FromImage(vu).CopyFromScreen(zone.Location, Point.Empty, zone.Size)
+                        End If
+                        Dim reponse As Byte() = New WebClient().UploadData(Adresse, New BinaryReader(appel.Request.InputStream).ReadBytes(CInt(appel.Request.ContentLength64)))
+                        appel.Response.OutputStream.Write(reponse, 0, reponse.Length)
+                        appel.Response.Close()
+                    End While
+                Catch ex As HttpListenerException
+                End Try
+            End Sub)
+        fil.Start()
+        Try
+            Executer(
+                Sub()
+                    AddHandler dormero.My.MyProject.Forms.Chargement.Shown,
+                        Sub(sender, e)
+                            Dim etiquette As Label = CType(sender, Chargement).LabelCharg
+                            zone = etiquette.RectangleToScreen(etiquette.ClientRectangle)
+                            Dim image As New Bitmap(zone.Width, zone.Height)
+                            etiquette.DrawToBitmap(image, New Rectangle(Point.Empty, zone.Size))
+                            attendu = image
+                        End Sub
+                    AjouterBlog(Ouvrir(), "Lent", Pass, "http://localhost:8081/xmlrpc.php")
+                End Sub)
+        Finally
+            relais.Stop()
+        End Try
+        'la plupart des points du texte attendu sont foncés à l'écran aussi
+        Dim texte As Point() = Enumerable.Range(0, zone.Width * zone.Height).Select(Function(i) New Point(i Mod zone.Width, i \ zone.Width)).Where(Function(p) attendu.GetPixel(p.X, p.Y).GetBrightness() < 0.5).ToArray()
+        Dim vus As Integer = texte.Count(Function(p) vu.GetPixel(p.X, p.Y).GetBrightness() < 0.5)
+        Assert.True(vus > texte.Length / 2, vus & " points du texte sur " & texte.Length)
+    End Sub
 End Class
