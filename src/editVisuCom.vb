@@ -82,7 +82,7 @@ Public Class editVisuCom
     Private Sub ButtonPub_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPub.Click
         Dim commentaire As String = RichTextBoxContenu.Text
         Dim fg As Integer = 0
-        Dim fg2 As Boolean = False
+        Dim fg2 As Boolean = True
         ' Only empty text is refused; whitespace alone passes.
         If commentaire.Length = 0 Then
             MessageBox.Show("Veulliez écrire quelque chose", "Edition de commentaire", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -90,8 +90,8 @@ Public Class editVisuCom
             If Not accueil.noConnexion Then 'si pas hors ligne
                 fg2 = xmlWord.editComBlog(CInt(comId), commentaire, auteur, dte)
             End If
-            ' This overwrites the online result, so the message reflects only the local save.
-            fg2 = fonctions.ecrireComFichier(CInt(postId), CInt(comId), commentaire, dte, auteur)
+            ' The online result, when online, and the local save both decide the message.
+            fg2 = fonctions.ecrireComFichier(CInt(postId), CInt(comId), commentaire, dte, auteur) And fg2
 
             accueil.updateListMessageOff()
             If fg2 Then

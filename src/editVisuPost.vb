@@ -193,7 +193,7 @@ Public Class editVisuPost
         Dim ping As Boolean = CheckBoxPing.Checked
 
         Dim idd As Integer = 0
-        Dim resultat As Boolean = False
+        Dim resultat As Boolean = True
 
         ' Only the title is required; empty content is accepted.
         If titre.Length = 0 Then
@@ -209,12 +209,12 @@ Public Class editVisuPost
         End If
 
         'Editer le post dans le fichier
-        resultat = fonctions.ecrirePostFichier(accueil.blogId, id, titre, contenu, categ, com, ping, dte, aut, False)
+        resultat = fonctions.ecrirePostFichier(accueil.blogId, id, titre, contenu, categ, com, ping, dte, aut, False) And resultat
 
         ' The list is refreshed after the file write so that it shows the saved values.
         accueil.updateListMessageOff()
 
-        ' Only the local file write decides which message is shown.
+        ' The online edit, when online, and the local file write both decide which message is shown.
         If resultat Then
             MessageBox.Show("Modification effectuée avec succés", "Modification effectuée")
         Else

@@ -27,6 +27,8 @@ Public Class fonctions
             Try
                 currentRow = MyReader.ReadFields()
                 If currentRow(0) = nomId Then
+                    ' The value may itself hold "->", so the fields after the key are joined back.
+                    currentRow(1) = String.Join("->", currentRow, 1, currentRow.Length - 1)
 
                     ' The first line of content sits on the "contenu->" line itself. The lines
                     ' after it are read raw with ReadLine, so they are not split on "->".
@@ -203,6 +205,7 @@ Public Class fonctions
 
             Catch ex As Microsoft.VisualBasic.FileIO.MalformedLineException
                 MsgBox("Line " & ex.Message & "is not valid and will be skipped.")
+                MyReader.Close()
                 Return False
             End Try
         End While
@@ -235,6 +238,7 @@ Public Class fonctions
                 End If
             Catch ex As Microsoft.VisualBasic.FileIO.MalformedLineException
                 MsgBox("Line " & ex.Message & "is not valid and will be skipped.")
+                MyReader.Close()
                 Return False
             End Try
         End While
@@ -281,6 +285,7 @@ Public Class fonctions
                 End If
             Catch ex As Microsoft.VisualBasic.FileIO.MalformedLineException
                 MsgBox("Line " & ex.Message & "is not valid and will be skipped.")
+                MyReader.Close()
                 Return False
             End Try
         End While
@@ -368,6 +373,7 @@ Public Class fonctions
         'Test offline / online
         Try
             reply = pingSender.Send(adress)
+            bp = reply.Status <> System.Net.NetworkInformation.IPStatus.Success
 
         Catch ex As Exception
             bp = True
@@ -480,6 +486,7 @@ Public Class fonctions
 
             Catch ex As Microsoft.VisualBasic.FileIO.MalformedLineException
                 MsgBox("Line " & ex.Message & "is not valid and will be skipped.")
+                MyReader88.Close()
                 Return False
             End Try
         End While
@@ -536,6 +543,7 @@ Public Class fonctions
 
             Catch ex As Microsoft.VisualBasic.FileIO.MalformedLineException
                 MsgBox("Line " & ex.Message & "is not valid and will be skipped.")
+                MyReader8.Close()
                 Return False
             End Try
         End While
@@ -573,6 +581,7 @@ Public Class fonctions
 
             Catch ex As Microsoft.VisualBasic.FileIO.MalformedLineException
                 MsgBox("Line " & ex.Message & "is not valid and will be skipped.")
+                MyReader8.Close()
                 Return False
             End Try
         End While

@@ -44,6 +44,16 @@ Public Class BlogsTests
                 Assert.Equal("Mon blog", f.LabelTitre.Text)
                 Assert.False(f.ButtonSynchro.Enabled)
                 Assert.Equal(New Object() {AdresseHorsLigne, Login, Pass}, New Object() {f.adress, f.login, f.pass})
+
+                ' un hôte qui se résout mais ne répond pas au ping s'ouvre hors ligne lui aussi
+                Dim echo As String = "/proc/sys/net/ipv4/icmp_echo_ignore_all"
+                Dim avant As String = File.ReadAllText(echo)
+                File.WriteAllText(echo, "1")
+                Try
+                    Assert.True(Basculer(f, AdresseHorsLigne, Adresse).noConnexion)
+                Finally
+                    File.WriteAllText(echo, avant)
+                End Try
             End Sub)
     End Sub
 

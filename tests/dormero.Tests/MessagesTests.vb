@@ -89,6 +89,17 @@ Public Class MessagesTests
                 Modifier(f, titre)
                 Assert.Contains(titre, TitresDuBlog())
                 Assert.Equal(titre, Fichiers.getPostIdText("messages/1/pub/post" & id & ".msg", "titre"))
+
+                ' un message que le blog n'a plus : la modification est dite en erreur
+                Blog.delPostBlog(id)
+                Blog.delPostBlog(id)
+                Messages.Clear()
+                Choisir(f.ListBoxPost, titre)
+                f.ButtonOuvrirPost.PerformClick()
+                Dim ev As editVisuPost = dormero.My.MyProject.Forms.editVisuPost
+                ev.ButtonEdit.PerformClick()
+                ev.ButtonPub.PerformClick()
+                Assert.Equal(New String() {"Erreur de communication", "Erreur lors de la modification"}, Messages)
             End Sub)
     End Sub
 
