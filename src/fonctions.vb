@@ -19,6 +19,7 @@ Public Class fonctions
 
         'récupération du post
         MyReader.Delimiters = New String() {"->"}
+        MyReader.HasFieldsEnclosedInQuotes = False
 
 
         ' Loop through the whole file.
@@ -190,6 +191,7 @@ Public Class fonctions
         Dim liste As New List(Of String)()
         Dim MyReader As Microsoft.VisualBasic.FileIO.TextFieldParser = My.Computer.FileSystem.OpenTextFieldParser("messages/" & accueil.blogId & "/categ.ini")
         MyReader.Delimiters = New String() {"->"}
+        MyReader.HasFieldsEnclosedInQuotes = False
 
         ' Loop through the whole file.
         Dim currentRow As String()
@@ -224,6 +226,7 @@ Public Class fonctions
 
         MyReader = My.Computer.FileSystem.OpenTextFieldParser("conf/profil.ini")
         MyReader.Delimiters = New String() {"->"}
+        MyReader.HasFieldsEnclosedInQuotes = False
 
         'on stoquera chaque fonction dans un tableau et chaque tableau de fonctions dans un tableau de profils.
         Dim ligne As String
@@ -254,6 +257,7 @@ Public Class fonctions
         Dim MyReader As Microsoft.VisualBasic.FileIO.TextFieldParser
         MyReader = My.Computer.FileSystem.OpenTextFieldParser("conf/profil.ini")
         MyReader.Delimiters = New String() {"->"}
+        MyReader.HasFieldsEnclosedInQuotes = False
 
         'même mecanique qu'avec le pseudoId
         While Not MyReader.EndOfData
@@ -472,6 +476,7 @@ Public Class fonctions
     Function getCategTempFichier()
         Dim MyReader88 As Microsoft.VisualBasic.FileIO.TextFieldParser = My.Computer.FileSystem.OpenTextFieldParser("messages/" + CStr(accueil.blogId) + "/categ.ini")
         MyReader88.Delimiters = New String() {"->"}
+        MyReader88.HasFieldsEnclosedInQuotes = False
         Dim liste8 As New List(Of String)
 
         ' Loop through the whole file.
@@ -530,6 +535,7 @@ Public Class fonctions
     Function deleteCategFichier(ByVal name As String)
         Dim MyReader8 As Microsoft.VisualBasic.FileIO.TextFieldParser = My.Computer.FileSystem.OpenTextFieldParser("messages/" + CStr(accueil.blogId) + "/categ.ini")
         MyReader8.Delimiters = New String() {"->"}
+        MyReader8.HasFieldsEnclosedInQuotes = False
         Dim liste8 As New List(Of String)
 
         ' Loop through the whole file.
@@ -568,6 +574,7 @@ Public Class fonctions
     Function getIdCategFichier(ByVal name As String)
         Dim MyReader8 As Microsoft.VisualBasic.FileIO.TextFieldParser = My.Computer.FileSystem.OpenTextFieldParser("messages/" + CStr(accueil.blogId) + "/categ.ini")
         MyReader8.Delimiters = New String() {"->"}
+        MyReader8.HasFieldsEnclosedInQuotes = False
 
         ' Loop through the whole file.
         Dim currentRow As String()

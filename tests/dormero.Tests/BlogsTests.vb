@@ -15,6 +15,10 @@ Public Class BlogsTests
                 Assert.Equal("Blog local", f.LabelTitre.Text)
                 Assert.Equal("Blog local", File.ReadAllText("messages/1/blogName.ini").Trim())
                 Assert.Empty(Messages)
+
+                ' un nom entre guillemets est relu tel quel au démarrage suivant
+                f = Basculer(f, "nom->Local", "nom->""Local"" cité")
+                Assert.Equal(New Object() {"""Local"" cité"}, f.ListBoxBlog.Items.Cast(Of Object)().ToArray())
             End Sub)
     End Sub
 

@@ -34,6 +34,9 @@ Public Class CategoriesTests
                 AjouterCategorie(f, nom)
                 Assert.Equal("-1", Fichiers.getIdCategFichier(nom))
                 Assert.Equal(New String() {nom}, Fichiers.getCategTempFichier().ToArray())
+                ' un nom entre guillemets est relu tel quel
+                AjouterCategorie(f, """Citée"" locale")
+                Assert.Contains("""Citée"" locale", f.ListBoxCateg.Items.Cast(Of String)())
                 SupprimerCategorie(f, duBlog)
                 Assert.Equal(New String() {id}, Fichiers.getIdCategTempFichier().ToArray())
                 Assert.DoesNotContain(duBlog, f.ListBoxCateg.Items.Cast(Of String)())

@@ -39,6 +39,11 @@ Public Class MessagesTests
                 Assert.Equal("100001", File.ReadAllText("messages/1/offLine.cpt").Trim())
                 Assert.Equal(New Object() {titre}, f.ListBoxPost.Items.Cast(Of Object)().ToArray())
                 Assert.True(Directory.Exists("messages/1/coms/100000/temp/edit"))
+
+                ' un titre entre guillemets est relu tel quel
+                Dim cite As String = """Cité"" hors ligne"
+                Assert.Equal(100001, Publier(f, cite))
+                Assert.Equal(cite, f.ListBoxPost.SelectedItem)
             End Sub)
     End Sub
 
