@@ -11,7 +11,6 @@ Public Class fonctions
         ' over several lines, ending at a "[endContenu]" line. This returns a List(Of String) of
         ' content lines for "contenu", a String for any other key, and -1 when the key is not
         ' found.
-        Dim message As String
         Dim ligne As String
         Dim mycollection As New List(Of String)
 
@@ -34,16 +33,11 @@ Public Class fonctions
                     ' The first line of content sits on the "contenu->" line itself. The lines
                     ' after it are read raw with ReadLine, so they are not split on "->".
                     If nomId = "contenu" Then
-                        message = ""
-
-                        message = message & currentRow(1) & ControlChars.NewLine
-
                         mycollection.Add(currentRow(1))
 
                         Do
                             ligne = MyReader.ReadLine()
                             If ligne <> "[endContenu]" Then
-                                message = message & ligne & ControlChars.NewLine
                                 mycollection.Add(ligne)
                             End If
                         Loop Until ligne = "[endContenu]"
@@ -91,7 +85,7 @@ Public Class fonctions
 
     'ecrire un post dans un fichier
     Function ecrirePostFichier(ByVal blogId As Integer, ByVal postId As Integer, ByVal titre As String, ByVal contenu As String, ByVal categ As String, ByVal com As Boolean, ByVal ping As Boolean, ByVal dte As Date, ByVal auteur As String, ByVal delCom As Boolean)
-        Dim bm As Boolean = False
+        Dim resultat As Boolean = False
         Dim name As String
         Dim tmp As Boolean = False
 
@@ -161,28 +155,28 @@ Public Class fonctions
 
 
                     ' créer le fichier delTmp.cm
-                    Dim MyWriter2 As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(blogId) + "/coms/" + CStr(postId) + "/delTmp.cm", False)
+                    Dim MyWriterDel As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(blogId) + "/coms/" + CStr(postId) + "/delTmp.cm", False)
                     ' This empties the comment deletion queue. Readers skip blank lines, so the
                     ' single empty line stands for "no entries".
-                    MyWriter2.WriteLine(String.Empty)
+                    MyWriterDel.WriteLine(String.Empty)
 
-                    MyWriter2.Close()
+                    MyWriterDel.Close()
 
-                    Dim MyWriter3 As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(blogId) + "/coms/" + CStr(postId) + "/offLine.cpt", False)
+                    Dim MyWriterCpt As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(blogId) + "/coms/" + CStr(postId) + "/offLine.cpt", False)
                     ' The comment counter starts again at 100000, which is the first id for
                     ' comments created offline.
-                    MyWriter3.WriteLine("100000")
-                    MyWriter3.Close()
+                    MyWriterCpt.WriteLine("100000")
+                    MyWriterCpt.Close()
                 End If
             End If
 
-            bm = True
+            resultat = True
 
         Catch ex As Exception
             MsgBox("erreur" & ex.Message)
         End Try
 
-        Return bm
+        Return resultat
 
     End Function
 
@@ -250,7 +244,7 @@ Public Class fonctions
     End Function
 
     'Supprime un profil du fichier
-    Function deleteProfilFichier(ByVal name As Integer)
+    Function deleteProfilFichier(ByVal id As Integer)
         Dim t As New List(Of String)
         Dim tab(6) As String
         Dim ligne As String
@@ -277,7 +271,7 @@ Public Class fonctions
                     ' The id is compared as a number, so a non-numeric id line throws
                     ' InvalidCastException, which the MalformedLineException handler does not
                     ' catch.
-                    If CDbl(tab(2)) <> name Then
+                    If CDbl(tab(2)) <> id Then
                         t.Add(ControlChars.NewLine & tab(0))
                         t.Add("nom->" & tab(1))
                         t.Add("id->" & tab(2))
@@ -297,9 +291,9 @@ Public Class fonctions
         MyReader.Close()
 
         'ecriture du fichier
-        Dim name2 As String = "conf/profil.ini"
+        Dim nomFichier As String = "conf/profil.ini"
         Dim MyWriter As IO.StreamWriter
-        MyWriter = My.Computer.FileSystem.OpenTextFileWriter(name2, False)
+        MyWriter = My.Computer.FileSystem.OpenTextFileWriter(nomFichier, False)
 
         'Ecriture de la liste t
         For Each elm As String In t
@@ -308,7 +302,7 @@ Public Class fonctions
         MyWriter.Close()
 
         'suppression du dossier correspondant
-        My.Computer.FileSystem.DeleteDirectory("messages/" & name, Microsoft.VisualBasic.FileIO.DeleteDirectoryOption.DeleteAllContents)
+        My.Computer.FileSystem.DeleteDirectory("messages/" & id, Microsoft.VisualBasic.FileIO.DeleteDirectoryOption.DeleteAllContents)
         Return True
     End Function
 
@@ -317,9 +311,9 @@ Public Class fonctions
 
         'écriture dans notre fichier
 
-        Dim name2 As String = "conf/profil.ini"
+        Dim nomFichier As String = "conf/profil.ini"
         Dim MyWriter As IO.StreamWriter
-        MyWriter = My.Computer.FileSystem.OpenTextFileWriter(name2, True)
+        MyWriter = My.Computer.FileSystem.OpenTextFileWriter(nomFichier, True)
         MyWriter.WriteLine(ControlChars.NewLine & "[startProfil]")
         MyWriter.WriteLine("nom->" & name)
         MyWriter.WriteLine("id->" & CStr(id))
@@ -337,28 +331,28 @@ Public Class fonctions
                 My.Computer.FileSystem.CreateDirectory("messages/" + CStr(id) + "/coms")
 
                 ' créer le fichier categ.ini
-                Dim MyWriter15 As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(id) + "/categ.ini", False)
-                MyWriter15.WriteLine(String.Empty)
-                MyWriter15.Close()
+                Dim MyWriterCateg As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(id) + "/categ.ini", False)
+                MyWriterCateg.WriteLine(String.Empty)
+                MyWriterCateg.Close()
 
                 ' créer le fichier delTmp.msg
-                Dim MyWriter01 As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(id) + "/delTmp.msg", False)
-                MyWriter01.WriteLine(String.Empty)
-                MyWriter01.Close()
+                Dim MyWriterDel As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(id) + "/delTmp.msg", False)
+                MyWriterDel.WriteLine(String.Empty)
+                MyWriterDel.Close()
 
                 ' créer le fichier offline.cpt
-                Dim MyWriter114 As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(id) + "/offLine.cpt", False)
+                Dim MyWriterCpt As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(id) + "/offLine.cpt", False)
                 ' The first offline post id is 100000, which keeps it above the ids of posts that
                 ' exist on the server.
-                MyWriter114.WriteLine("100000")
-                MyWriter114.Close()
+                MyWriterCpt.WriteLine("100000")
+                MyWriterCpt.Close()
 
                 ' créer le fichier blogName.ini
-                Dim MyWriter104 As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(id) + "/blogName.ini", False)
+                Dim MyWriterNom As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(id) + "/blogName.ini", False)
                 ' This is the same default text that getNomBlogFichier returns when the file
                 ' cannot be read.
-                MyWriter104.WriteLine("Nom du Blog")
-                MyWriter104.Close()
+                MyWriterNom.WriteLine("Nom du Blog")
+                MyWriterNom.Close()
             Catch ex As Exception
             End Try
         Return True
@@ -370,24 +364,24 @@ Public Class fonctions
         Dim pingSender As New System.Net.NetworkInformation.Ping
 
         Dim reply As System.Net.NetworkInformation.PingReply
-        Dim bp As Boolean = False
+        Dim horsLigne As Boolean = False
 
         ' Lets the form repaint before the blocking Send call.
         Windows.Forms.Application.DoEvents()
         'Test offline / online
         Try
             reply = pingSender.Send(adress)
-            bp = reply.Status <> System.Net.NetworkInformation.IPStatus.Success
+            horsLigne = reply.Status <> System.Net.NetworkInformation.IPStatus.Success
 
         Catch ex As Exception
-            bp = True
+            horsLigne = True
 
         End Try
 
         pingSender.Dispose()
         pingSender = Nothing
         reply = Nothing
-        Return bp
+        Return horsLigne
     End Function
 
     'recupéère le compteur de post offline
@@ -446,153 +440,153 @@ Public Class fonctions
 
     'Enregistre une nouvelle categ
     Function addCategFichier(ByVal name As String, ByVal keep As Boolean)
-        Dim MyWriter45 As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(accueil.blogId) + "/categ.ini", keep)
+        Dim MyWriter As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(accueil.blogId) + "/categ.ini", keep)
         'ajoute une categorie.
         Try
-            MyWriter45.WriteLine(name)
+            MyWriter.WriteLine(name)
         Catch ex As Exception
             Return False
         End Try
 
-        MyWriter45.Close()
+        MyWriter.Close()
         Return True
     End Function
 
     'sauvegarde de la categ temp
     Function addCategTempFichier(ByVal name As String)
-        Dim MyWriter45 As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(accueil.blogId) + "/categTemp.ini", True)
+        Dim MyWriter As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(accueil.blogId) + "/categTemp.ini", True)
         'ajoute une categorie.
         Try
-            MyWriter45.WriteLine(name)
+            MyWriter.WriteLine(name)
         Catch ex As Exception
             Return False
         End Try
 
-        MyWriter45.Close()
+        MyWriter.Close()
         Return True
     End Function
 
     'recupere les categ temp
     Function getCategTempFichier()
-        Dim MyReader88 As Microsoft.VisualBasic.FileIO.TextFieldParser = My.Computer.FileSystem.OpenTextFieldParser("messages/" + CStr(accueil.blogId) + "/categ.ini")
-        MyReader88.Delimiters = New String() {"->"}
-        MyReader88.HasFieldsEnclosedInQuotes = False
-        Dim liste8 As New List(Of String)
+        Dim MyReader As Microsoft.VisualBasic.FileIO.TextFieldParser = My.Computer.FileSystem.OpenTextFieldParser("messages/" + CStr(accueil.blogId) + "/categ.ini")
+        MyReader.Delimiters = New String() {"->"}
+        MyReader.HasFieldsEnclosedInQuotes = False
+        Dim liste As New List(Of String)
 
         ' Loop through the whole file.
         Dim currentRow As String()
-        While Not MyReader88.EndOfData
+        While Not MyReader.EndOfData
             Try
-                currentRow = MyReader88.ReadFields()
+                currentRow = MyReader.ReadFields()
 
                 If currentRow(0) = "-1" Then
-                    liste8.Add(currentRow(1))
+                    liste.Add(currentRow(1))
                 End If
 
             Catch ex As Microsoft.VisualBasic.FileIO.MalformedLineException
                 MsgBox("Line " & ex.Message & "is not valid and will be skipped.")
-                MyReader88.Close()
+                MyReader.Close()
                 Return False
             End Try
         End While
-        MyReader88.Close()
-        Return liste8
+        MyReader.Close()
+        Return liste
     End Function
 
     'delete la categ temp 
     Function deleteCategTempFichier(ByVal id As String)
-        Dim MyWriter45 As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(accueil.blogId) + "/categTemp.ini", True)
+        Dim MyWriter As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(accueil.blogId) + "/categTemp.ini", True)
         'ajoute une categorie.
         Try
-            MyWriter45.WriteLine(id)
+            MyWriter.WriteLine(id)
 
         Catch ex As Exception
             Return False
         End Try
 
-        MyWriter45.Close()
+        MyWriter.Close()
         Return True
     End Function
 
     'recupere les id categ temp 
     Function getIdCategTempFichier()
-        Dim MyReader07 As IO.StreamReader
-        Dim liste7 As New List(Of String)
-        MyReader07 = My.Computer.FileSystem.OpenTextFileReader("messages/" + CStr(accueil.blogId) + "/categTemp.ini")
+        Dim MyReader As IO.StreamReader
+        Dim liste As New List(Of String)
+        MyReader = My.Computer.FileSystem.OpenTextFileReader("messages/" + CStr(accueil.blogId) + "/categTemp.ini")
         Try
-            While Not MyReader07.EndOfStream
-                liste7.Add(MyReader07.ReadLine)
+            While Not MyReader.EndOfStream
+                liste.Add(MyReader.ReadLine)
             End While
         Catch ex As Exception
-            MyReader07.Close()
+            MyReader.Close()
             Return False
         End Try
-        MyReader07.Close()
-        Return liste7
+        MyReader.Close()
+        Return liste
     End Function
 
     'supprime une categ
     Function deleteCategFichier(ByVal name As String)
-        Dim MyReader8 As Microsoft.VisualBasic.FileIO.TextFieldParser = My.Computer.FileSystem.OpenTextFieldParser("messages/" + CStr(accueil.blogId) + "/categ.ini")
-        MyReader8.Delimiters = New String() {"->"}
-        MyReader8.HasFieldsEnclosedInQuotes = False
-        Dim liste8 As New List(Of String)
+        Dim MyReader As Microsoft.VisualBasic.FileIO.TextFieldParser = My.Computer.FileSystem.OpenTextFieldParser("messages/" + CStr(accueil.blogId) + "/categ.ini")
+        MyReader.Delimiters = New String() {"->"}
+        MyReader.HasFieldsEnclosedInQuotes = False
+        Dim liste As New List(Of String)
 
         ' Loop through the whole file.
         Dim currentRow As String()
-        While Not MyReader8.EndOfData
+        While Not MyReader.EndOfData
             Try
-                currentRow = MyReader8.ReadFields()
+                currentRow = MyReader.ReadFields()
                 If currentRow(1) <> name Then
-                    liste8.Add(currentRow(0) & "->" & currentRow(1))
+                    liste.Add(currentRow(0) & "->" & currentRow(1))
                 End If
 
             Catch ex As Microsoft.VisualBasic.FileIO.MalformedLineException
                 MsgBox("Line " & ex.Message & "is not valid and will be skipped.")
-                MyReader8.Close()
+                MyReader.Close()
                 Return False
             End Try
         End While
-        MyReader8.Close()
+        MyReader.Close()
 
-        Dim MyWriter46 As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(accueil.blogId) + "/categ.ini", False)
+        Dim MyWriter As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" + CStr(accueil.blogId) + "/categ.ini", False)
         Try
 
-            For Each line As String In liste8
-                MyWriter46.WriteLine(line)
+            For Each line As String In liste
+                MyWriter.WriteLine(line)
 
             Next
         Catch ex As Exception
             Return False
         End Try
 
-        MyWriter46.Close()
+        MyWriter.Close()
         Return True
     End Function
 
     'recupere les id categ
     Function getIdCategFichier(ByVal name As String)
-        Dim MyReader8 As Microsoft.VisualBasic.FileIO.TextFieldParser = My.Computer.FileSystem.OpenTextFieldParser("messages/" + CStr(accueil.blogId) + "/categ.ini")
-        MyReader8.Delimiters = New String() {"->"}
-        MyReader8.HasFieldsEnclosedInQuotes = False
+        Dim MyReader As Microsoft.VisualBasic.FileIO.TextFieldParser = My.Computer.FileSystem.OpenTextFieldParser("messages/" + CStr(accueil.blogId) + "/categ.ini")
+        MyReader.Delimiters = New String() {"->"}
+        MyReader.HasFieldsEnclosedInQuotes = False
 
         ' Loop through the whole file.
         Dim currentRow As String()
-        While Not MyReader8.EndOfData
+        While Not MyReader.EndOfData
             Try
-                currentRow = MyReader8.ReadFields()
+                currentRow = MyReader.ReadFields()
                 If currentRow(1) = name Then
-                    MyReader8.Close()
+                    MyReader.Close()
                     Return currentRow(0)
                 End If
 
             Catch ex As Microsoft.VisualBasic.FileIO.MalformedLineException
                 MsgBox("Line " & ex.Message & "is not valid and will be skipped.")
-                MyReader8.Close()
+                MyReader.Close()
                 Return False
             End Try
         End While
-        MyReader8.Close()
+        MyReader.Close()
 
         Return False
     End Function
@@ -612,16 +606,16 @@ Public Class fonctions
 
     'recupere le nom du blog
     Function getNomBlogFichier()
-        Dim MyReader8 As IO.StreamReader = My.Computer.FileSystem.OpenTextFileReader("messages/" + CStr(accueil.blogId) + "/blogName.ini")
+        Dim MyReader As IO.StreamReader = My.Computer.FileSystem.OpenTextFileReader("messages/" + CStr(accueil.blogId) + "/blogName.ini")
         Dim res As String
 
         Try
-            res = MyReader8.ReadLine()
+            res = MyReader.ReadLine()
         Catch ex As Exception
             res = "Nom du Blog"
         End Try
 
-        MyReader8.Close()
+        MyReader.Close()
         Return res
 
     End Function
@@ -631,48 +625,48 @@ Public Class fonctions
 
         ' Creates the counter at 0 the first time, so the read below always finds a file.
         If Not My.Computer.FileSystem.FileExists("conf/cptBlog.ini") Then
-            Dim MyWriter3 As IO.StreamWriter = New IO.StreamWriter("conf/cptBlog.ini", False)
-            MyWriter3.WriteLine("0")
-            MyWriter3.Close()
+            Dim MyWriter As IO.StreamWriter = New IO.StreamWriter("conf/cptBlog.ini", False)
+            MyWriter.WriteLine("0")
+            MyWriter.Close()
         End If
-        Dim MyReader6 As IO.TextReader = New IO.StreamReader("conf/cptBlog.ini")
-        Dim cpt As Integer = MyReader6.ReadLine()
-        MyReader6.Close()
+        Dim MyReader As IO.TextReader = New IO.StreamReader("conf/cptBlog.ini")
+        Dim cpt As Integer = MyReader.ReadLine()
+        MyReader.Close()
 
         Return cpt
     End Function
 
     'enregistrement du cpt blog
     Sub updateCptBlog(ByVal value As Integer)
-        Dim MyWriter3 As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("conf/cptBlog.ini", False)
-        MyWriter3.WriteLine(value)
+        Dim MyWriter As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("conf/cptBlog.ini", False)
+        MyWriter.WriteLine(value)
 
-        MyWriter3.Close()
+        MyWriter.Close()
     End Sub
 
     'Recupere les msg ds delTmp.msg
     Function getMsgDelTemp()
-        Dim MyReader60 As IO.StreamReader = New IO.StreamReader("messages/" + CStr(accueil.blogId) + "/delTmp.msg")
+        Dim MyReader As IO.StreamReader = New IO.StreamReader("messages/" + CStr(accueil.blogId) + "/delTmp.msg")
         Dim ligne As String
         Dim listeDelMsg As New List(Of String)
 
         ' Blank lines are skipped. This includes the empty line written when the file is created,
         ' so a new queue reads as empty.
-        While Not MyReader60.EndOfStream
-            ligne = MyReader60.ReadLine()
+        While Not MyReader.EndOfStream
+            ligne = MyReader.ReadLine()
             If ligne <> "" Then
                 listeDelMsg.Add(ligne)
             End If
         End While
-        MyReader60.Close()
+        MyReader.Close()
         Return listeDelMsg
     End Function
 
     'ajout une ligne ds delTmp.mgs
     Sub updateMsgDelTemp(ByVal id As String)
-        Dim MyWriter51 As IO.StreamWriter = New IO.StreamWriter("messages/" + CStr(accueil.blogId) + "/delTmp.msg", True)
-        MyWriter51.WriteLine(id)
-        MyWriter51.Close()
+        Dim MyWriter As IO.StreamWriter = New IO.StreamWriter("messages/" + CStr(accueil.blogId) + "/delTmp.msg", True)
+        MyWriter.WriteLine(id)
+        MyWriter.Close()
     End Sub
 
     ''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -681,46 +675,46 @@ Public Class fonctions
 
     'enregistrement de comm dans un fichier
     Function ecrireComFichier(ByVal postId As Integer, ByVal comId As Integer, ByVal contenu As String, ByVal dte As Date, ByVal auteur As String)
-        Dim bm As Boolean = False
-        Dim name1 As String
+        Dim resultat As Boolean = False
+        Dim name As String
         Try
-            Dim MyWriter1 As IO.StreamWriter
+            Dim MyWriter As IO.StreamWriter
 
 
             If accueil.noConnexion = True Then
                 ' An offline edit of a server comment goes to temp/edit, and its pub copy is
                 ' deleted so it is listed once by getComByPostId.
                 If comId < 100000 Then
-                    name1 = "messages/" & accueil.blogId & "/coms/" & postId & "/temp/edit/com" & comId & ".cm"
+                    name = "messages/" & accueil.blogId & "/coms/" & postId & "/temp/edit/com" & comId & ".cm"
 
                     'suprimer le com dans pub
                     If My.Computer.FileSystem.FileExists("messages/" & accueil.blogId & "/coms/" & postId & "/pub/com" & comId & ".cm") Then
                         My.Computer.FileSystem.DeleteFile("messages/" & accueil.blogId & "/coms/" & postId & "/pub/com" & comId & ".cm")
                     End If
                 Else
-                    name1 = "messages/" & accueil.blogId & "/coms/" & postId & "/temp/com" & comId & ".cm"
+                    name = "messages/" & accueil.blogId & "/coms/" & postId & "/temp/com" & comId & ".cm"
                 End If
             Else
-                name1 = "messages/" & accueil.blogId & "/coms/" & postId & "/pub/com" & comId & ".cm"
+                name = "messages/" & accueil.blogId & "/coms/" & postId & "/pub/com" & comId & ".cm"
             End If
-            MyWriter1 = My.Computer.FileSystem.OpenTextFileWriter(name1, False)
+            MyWriter = My.Computer.FileSystem.OpenTextFileWriter(name, False)
 
-            MyWriter1.WriteLine("post_id->{0}", postId)
-            MyWriter1.WriteLine("com_id->{0}", comId)
-            MyWriter1.Write("contenu->{0}{1}", contenu, ControlChars.NewLine)
-            MyWriter1.WriteLine("[endContenu]")
+            MyWriter.WriteLine("post_id->{0}", postId)
+            MyWriter.WriteLine("com_id->{0}", comId)
+            MyWriter.Write("contenu->{0}{1}", contenu, ControlChars.NewLine)
+            MyWriter.WriteLine("[endContenu]")
 
-            MyWriter1.WriteLine("auteur->" & auteur)
-            MyWriter1.WriteLine("date->" & dte)
+            MyWriter.WriteLine("auteur->" & auteur)
+            MyWriter.WriteLine("date->" & dte)
 
 
-            MyWriter1.Close()
-            bm = True
+            MyWriter.Close()
+            resultat = True
         Catch ex As Exception
             Return False
         End Try
 
-        Return bm
+        Return resultat
     End Function
 
     'récupère les com d'un post
@@ -773,18 +767,18 @@ Public Class fonctions
 
     'Recupere les coms à corbeille
     Function getComDelTemp(ByVal idPost As Integer)
-        Dim MyReader2 As IO.StreamReader = New IO.StreamReader("messages/" + CStr(accueil.blogId) + "/coms/" + CStr(idPost) + "/delTmp.cm")
+        Dim MyReader As IO.StreamReader = New IO.StreamReader("messages/" + CStr(accueil.blogId) + "/coms/" + CStr(idPost) + "/delTmp.cm")
         Dim ligne As String
         Dim listeDelMsg As New List(Of String)
 
         ' As with delTmp.msg, blank lines are skipped so a freshly reset queue reads as empty.
-        While Not MyReader2.EndOfStream
-            ligne = MyReader2.ReadLine()
+        While Not MyReader.EndOfStream
+            ligne = MyReader.ReadLine()
             If ligne <> "" Then
                 listeDelMsg.Add(ligne)
             End If
         End While
-        MyReader2.Close()
+        MyReader.Close()
         Return listeDelMsg
     End Function
 
@@ -797,7 +791,7 @@ Public Class fonctions
 
     'verifie si un commentaire a contenu de nouvelles information a transmetre
     Function getCptComOffline(ByVal id As Integer)
-        Dim MyReader As New IO.StreamReader("messages/" & CStr(accueil.blogId) & "/coms/" & CStr(id) & "/offLine.cpt")
+        Dim MyReader As New IO.StreamReader("messages/" & accueil.blogId & "/coms/" & id & "/offLine.cpt")
 
         ' CInt throws on an empty or non-numeric counter file.
         Dim cpt As Integer = CInt(MyReader.ReadLine())
@@ -807,7 +801,7 @@ Public Class fonctions
 
     'met à jour les com
     Sub updateCptComOffline(ByVal id As Integer, ByVal value As Integer)
-        Dim MyWriter As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" & CStr(accueil.blogId) & "/coms/" & CStr(id) & "/offLine.cpt", False)
+        Dim MyWriter As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("messages/" & accueil.blogId & "/coms/" & id & "/offLine.cpt", False)
         MyWriter.WriteLine(value)
         MyWriter.Close()
     End Sub
@@ -815,11 +809,10 @@ Public Class fonctions
     'move Com
     Sub moveCom(ByVal oldId As Integer, ByVal newId As String)
 
-        Dim dirDest As String = "messages/" & accueil.blogId & "/coms/" & oldId
-        Dim dirTemp As String = "messages/" & accueil.blogId & "/coms/" & newId
+        Dim dirSource As String = "messages/" & accueil.blogId & "/coms/" & oldId
 
-        If My.Computer.FileSystem.DirectoryExists(dirDest) Then
-            My.Computer.FileSystem.RenameDirectory(dirDest, newId)
+        If My.Computer.FileSystem.DirectoryExists(dirSource) Then
+            My.Computer.FileSystem.RenameDirectory(dirSource, newId)
         End If
     End Sub
 
