@@ -81,20 +81,19 @@ Public Class editVisuCom
 
     Private Sub ButtonPub_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPub.Click
         Dim commentaire As String = RichTextBoxContenu.Text
-        Dim fg As Integer = 0
-        Dim fg2 As Boolean = True
+        Dim resultat As Boolean = True
         ' Only empty text is refused; whitespace alone passes.
         If commentaire.Length = 0 Then
             MessageBox.Show("Veulliez écrire quelque chose", "Edition de commentaire", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Else
             If Not accueil.noConnexion Then 'si pas hors ligne
-                fg2 = xmlWord.editComBlog(CInt(comId), commentaire, auteur, dte)
+                resultat = xmlWord.editComBlog(CInt(comId), commentaire, auteur, dte)
             End If
             ' The online result, when online, and the local save both decide the message.
-            fg2 = fonctions.ecrireComFichier(CInt(postId), CInt(comId), commentaire, dte, auteur) And fg2
+            resultat = fonctions.ecrireComFichier(CInt(postId), CInt(comId), commentaire, dte, auteur) And resultat
 
             accueil.updateListMessageOff()
-            If fg2 Then
+            If resultat Then
                 MessageBox.Show("Modification effectuée avec succés", "Modification effectuée")
             Else
                 MessageBox.Show("Erreur lors de la modification", "Erreur")

@@ -4,8 +4,8 @@ Public Class editVisuPost
     Dim cont As List(Of String)
     Dim cate As String
     Dim id As Integer
-    Dim comm As Boolean
-    Dim pig As Boolean
+    Dim autCom As Boolean
+    Dim autPing As Boolean
     Dim dte As DateTime
     Dim aut As String
 
@@ -56,10 +56,10 @@ Public Class editVisuPost
         ' empty, setting index 0 throws.
         ComboBoxCateg.SelectedIndex = index
 
-        If comm Then
+        If autCom Then
             CheckBoxCom.Checked = True
         End If
-        If pig Then
+        If autPing Then
             CheckBoxPing.Checked = True
         End If
 
@@ -82,8 +82,8 @@ Public Class editVisuPost
         titr = titre
         cont = contenu
         cate = categ
-        comm = com
-        pig = ping
+        autCom = com
+        autPing = ping
         id = CInt(postId)
         aut = auteur
         dte = DateTime.Parse(dateMsg)
@@ -98,7 +98,7 @@ Public Class editVisuPost
 
         ' Day and month are not zero-padded, so day 5 of month 3 gives "5/3/" followed by the
         ' year.
-        RichTextBoxInfo.Text = "Publié le " & CStr(dte.Day) & "/" & CStr(dte.Month) & "/" & CStr(dte.Year) & " par " & auteur & " dans la catégorie """ & categ & """"
+        RichTextBoxInfo.Text = "Publié le " & dte.Day & "/" & dte.Month & "/" & dte.Year & " par " & auteur & " dans la catégorie """ & categ & """"
 
         RichTextBoxInfo.Text &= vbCrLf & "Les commentaires sont "
 
@@ -123,7 +123,7 @@ Public Class editVisuPost
 
         RichTextBoxVisuContenu.Text = RichTextBoxContenu.Text
 
-        RichTextBoxInfo.Text = "Publié le " & CStr(dte.Day) & "/" & CStr(dte.Month) & "/" & CStr(dte.Year) & " par " & aut & " dans la catégorie """ & ComboBoxCateg.SelectedItem & """"
+        RichTextBoxInfo.Text = "Publié le " & dte.Day & "/" & dte.Month & "/" & dte.Year & " par " & aut & " dans la catégorie """ & ComboBoxCateg.SelectedItem & """"
 
         RichTextBoxInfo.Text &= vbCrLf & "Les commentaires sont "
 
@@ -192,7 +192,6 @@ Public Class editVisuPost
         Dim com As Boolean = CheckBoxCom.Checked
         Dim ping As Boolean = CheckBoxPing.Checked
 
-        Dim idd As Integer = 0
         Dim resultat As Boolean = True
 
         ' Only the title is required; empty content is accepted.
