@@ -167,23 +167,23 @@ Public Class xmlWord
         Dim postStruc As New XmlRpcStruct()
         postStruc.Add("title", titre)
         postStruc.Add("description", contenu)
-        postStruc.Add("dateCreated", CType(System.DateTime.UtcNow, DateTime))
+        postStruc.Add("dateCreated", System.DateTime.UtcNow)
         ' The post is sent with exactly one category.
         postStruc.Add("categories", New String() {categ})
 
-        Dim comm As String = "closed"
+        Dim etatCom As String = "closed"
         If com = True Then
-            comm = "open"
+            etatCom = "open"
         End If
 
 
-        Dim ping1 As String = "closed"
+        Dim etatPing As String = "closed"
         If ping = True Then
-            ping1 = "open"
+            etatPing = "open"
         End If
 
-        postStruc.Add("mt_allow_comments", comm)
-        postStruc.Add("mt_allow_pings", ping1)
+        postStruc.Add("mt_allow_comments", etatCom)
+        postStruc.Add("mt_allow_pings", etatPing)
 
         ' The fifth argument, True, asks the server to publish the post rather than keep it as a
         ' draft.
@@ -219,19 +219,19 @@ Public Class xmlWord
         postStruc.Add("dateCreated", dte)
         postStruc.Add("categories", New String() {categ})
 
-        Dim comm As String = "closed"
+        Dim etatCom As String = "closed"
         If com = True Then
-            comm = "open"
+            etatCom = "open"
         End If
 
 
-        Dim ping1 As String = "closed"
+        Dim etatPing As String = "closed"
         If ping = True Then
-            ping1 = "open"
+            etatPing = "open"
         End If
 
-        postStruc.Add("mt_allow_comments", comm)
-        postStruc.Add("mt_allow_pings", ping1)
+        postStruc.Add("mt_allow_comments", etatCom)
+        postStruc.Add("mt_allow_pings", etatPing)
 
         ' metaWeblog.editPost takes the post id as its first argument, where the other calls put
         ' the blog address.
@@ -256,7 +256,6 @@ Public Class xmlWord
         proxy.Url = accueil.adress
 
 
-        Dim postStruc As New XmlRpcStruct()
         ' The argument order here is address, post id, login, password. The post id must stay
         ' second.
         Dim args As String() = New String(3) {accueil.adress, id, accueil.login, accueil.pass}
@@ -316,11 +315,11 @@ Public Class xmlWord
     ''' Uses the credentials passed in rather than the stored ones, so a login can be checked before
     ''' it is saved.
     ''' </summary>
-    Function testConnexion(ByVal a As String, ByVal l As String, ByVal p As String)
+    Function testConnexion(ByVal adress As String, ByVal login As String, ByVal pass As String)
         Dim proxy As IWP = XmlRpcProxyGen.Create(GetType(IWP))
-        proxy.Url = a
+        proxy.Url = adress
 
-        Dim args As String() = New String(3) {a, l, p, "blog_title"}
+        Dim args As String() = New String(3) {adress, login, pass, "blog_title"}
 
         Try
             Dim xmlStruct As XmlRpcStruct = CType(proxy.getOptions(args), XmlRpcStruct)
