@@ -5,11 +5,11 @@
 Public Class Synchronisation
 
     ''' <summary>
-    ''' Runs the whole sync, not only categories. The order is category adds, category deletes,
+    ''' Runs the whole sync. The order is category adds, category deletes,
     ''' category file rebuild, new posts, edited posts, post deletes, pub rebuild, then comments for
     ''' each post folder.
     ''' </summary>
-    Public Sub synchroCateg()
+    Public Sub synchroniser()
         '------------------------------ recupérer les categories des blogs -----------------------------------
         'recuperer les categories d'un blog --> (categoryId ,ParentId, categoryName)
         '-----------------------------------------------------------------------------------------------------
@@ -17,10 +17,9 @@ Public Class Synchronisation
         'parcourir la categ pour chercher le nom correspondant --> recuperer le fichier (categorie lorsque categ 1)
         'categ 
         Dim categBlog As xmlWord.category()
-        Dim categBlogId As Integer = 0
 
         For Each categ As String In fonctions.getCategTempFichier()
-            categBlogId = xmlWord.addCategBlog(categ)
+            xmlWord.addCategBlog(categ)
         Next
 
         ' suppression des categ donn l id enregistré dans le fichier
@@ -167,7 +166,7 @@ Public Class Synchronisation
             streamDelTmp.Close()
         End If
 
-        ' ------------------------------ STEP 2 MISE A JOUR DES POSTS METTRE LES FICHIERS A JOUR AVEC AU MOINS LE NUMERO DE POST ------------------
+        ' ------------------------------ MISE A JOUR DES POSTS METTRE LES FICHIERS A JOUR AVEC AU MOINS LE NUMERO DE POST ------------------
         'enregister les nouveau posts dans le fichier
         Dim filesPosts As ObjectModel.ReadOnlyCollection(Of String)
         ' This requires the pub folder to exist. It is emptied before the fetch, so if getPosts
@@ -299,11 +298,11 @@ Public Class Synchronisation
             End If
 
             'Pour chaque commentaire du blog pub --> creer un fichier 
-            Dim comBloues As ObjectModel.ReadOnlyCollection(Of String)
+            Dim filesComPub As ObjectModel.ReadOnlyCollection(Of String)
             ' The pub subfolder must exist in each post folder, or GetFiles throws.
-            comBloues = My.Computer.FileSystem.GetFiles("messages/" & accueil.blogId & "/coms/" & idPost & "/pub")
-            For Each comBlou In comBloues
-                System.IO.File.Delete(comBlou)
+            filesComPub = My.Computer.FileSystem.GetFiles("messages/" & accueil.blogId & "/coms/" & idPost & "/pub")
+            For Each fileComPub In filesComPub
+                System.IO.File.Delete(fileComPub)
             Next
 
             Dim comBlog() As xmlWord.Comment

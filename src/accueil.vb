@@ -82,7 +82,7 @@ Public Class accueil
         Chargement.Show()
         Chargement.Refresh()
         Application.DoEvents()
-        Synchronisation.synchroCateg()
+        Synchronisation.synchroniser()
         Chargement.Close()
         updateListMessageOff()
     End Sub
